@@ -57,7 +57,7 @@ Module UIStrings
         Map_Str(safStrings.str_ErrLoadingQlikView, "Error loading QlikView data", "Viga QlikView andmete lugemisel", "Error loading QlikView data")
         Map_Str(safStrings.str_ErrAccessNotSupported, "This QlikView form is supported on SQLServer only!",
                 "Antud QlikView vormi saab avada ainult SQLServeri andmebaasis!",
-                "This QlikView form is supported on SQLServer only!'")
+                "This QlikView form is supported on SQLServer only!")
         Map_Str(safStrings.str_ErrQVLicensingError,
                 "QlikView licensing error, decrease active QV users count in SAF Administrator.",
                 "QlikView litsentseerimse viga, vähendage aktiivsete QV kasutajate arvu SAF Administraatoris.")

@@ -1,0 +1,11 @@
+Module Program
+    ' Arguments: a SAFLanguageEnum member name, then the tokens.
+    Sub Main(args As String())
+        LoadSAFStrings()
+        gSAFLang = [Enum].Parse(GetType(SAFLanguageEnum), args(0))
+        Console.WriteLine(SStr(safStrings.LNG))
+        For id As safStrings = safStrings.str_First + 1 To safStrings.str_Last - 1
+            Console.WriteLine(SStr(id, args.Skip(1).ToArray()))
+        Next
+    End Sub
+End Module
