@@ -89,7 +89,7 @@ Module UIStrings
                     s = Replace(s, "%" & CStr(i + 1), CStr(aTokens(i)), 1, -1, vbTextCompare)
                 Next
             End If
-        ElseIf sID = UIStrings.safStrings.LNG Then
+        ElseIf sID = safStrings.LNG Then
             Select Case gSAFLang
                 Case SAFLanguageEnum.safEst
                     s = "EST"
